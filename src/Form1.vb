@@ -232,11 +232,11 @@ Public Class Form1
 
 
     '--------------------------------drag & drop----------------------------------
-    Private Sub lblDrag_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub lblDrag_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lblDrag.DragDrop
         DropDeFitxer(sender, e, 0, lblDrag)
     End Sub
 
-    Private Sub lblDrag_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub lblDrag_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lblDrag.DragEnter
         EfecteDrag(sender, e)
     End Sub
     ''' <summary>
@@ -462,6 +462,7 @@ Public Class Form1
                     Dim xInfo As New frmInfo(Lng, True)
                     xInfo.ShowDialog()
                     If (xInfo.Accepted = True) Then
+                        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\Harmonizer Config")
                         File.CreateText(FileName)
                         Blinker.Enabled = True
                     Else
@@ -500,7 +501,7 @@ Public Class Form1
             GSkin()
         End If
     End Sub
-    Private Sub lblDrag_DragLeave(sender As System.Object, e As System.EventArgs)
+    Private Sub lblDrag_DragLeave(sender As System.Object, e As System.EventArgs) Handles lblDrag.DragLeave
         If Not (lblDrag.Text = Lng.getString(1)) Then lblDrag.Text = Lng.getString(1)
         DragIN = False
         GSkin()
@@ -630,21 +631,18 @@ Public Class Form1
                 If LaunchFoward = True Then
                     LaunchFoward = False
                     If CrossFadeMode = False Then
-                        ' The seek happens once, to a quarter of the trackbar maximum, because the
-                        ' flag is cleared first and later Playing events do not seek again. With a
-                        ' 240 s maximum the track starts at 60 s.
-                        Rep.Ctlcontrols.currentPosition = trackPlay.Maximum / 4
+                        ' The seek happens once, to a quarter of the track's duration, because the
+                        ' flag is cleared first and later Playing events do not seek again. A 240 s
+                        ' track starts at 60 s.
+                        Rep.Ctlcontrols.currentPosition = Rep.currentMedia.duration / 4
                     Else
                         Dim xPlayer As AxWMPLib.AxWindowsMediaPlayer = Nothing
-                        Dim xTrackbar As TrackBar = Nothing
                         If MasterA = True Then
                             xPlayer = PlayerA
-                            xTrackbar = trackPlay
                         Else
                             xPlayer = PlayerB
-                            xTrackbar = trackPlayB
                         End If
-                        xPlayer.Ctlcontrols.currentPosition = xTrackbar.Maximum / 4
+                        xPlayer.Ctlcontrols.currentPosition = xPlayer.currentMedia.duration / 4
                     End If
                 End If
             Case WMPLib.WMPPlayState.wmppsMediaEnded 'Do Nothing
