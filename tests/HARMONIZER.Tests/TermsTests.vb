@@ -8,9 +8,7 @@ Public Class TermsTests
 
     Public Sub New()
         SaveSettings()
-        For Each marker In Markers()
-            IO.File.Delete(marker)
-        Next
+        If IO.Directory.Exists(ConfigFolder) Then IO.Directory.Delete(ConfigFolder, True)
     End Sub
 
     <Fact>
