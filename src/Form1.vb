@@ -140,9 +140,10 @@ Public Class Form1
         Config = CM.LoadConfig
         MasterA = False
 
-        ' trackPlayB sits on top of trackPlay, and LaunchItem shows only the bar of the player
-        ' receiving the track.
+        ' trackPlayB sits on top of trackPlay, hidden until LaunchItem shows only the bar of the
+        ' player receiving the track.
         trackPlayB.Location = trackPlay.Location
+        trackPlayB.Visible = False
         PlayerA.Visible = False
         PlayerB.Visible = False
         If IsNothing(Config) = True Then

@@ -16,7 +16,8 @@ Public Class PlayerTests
             Assert.Equal(WMPPlayState.wmppsPaused, main.PlayerA.playState)
             Raise(main.cmdPlayButton, "OnClick", EventArgs.Empty)
             Assert.Equal(WMPPlayState.wmppsPlaying, main.PlayerA.playState)
-            ' Dragging the bar: Scroll, then the new value.
+            ' Dragging the bar the user sees: Scroll, then the new value.
+            Assert.Same(main.trackPlay, main.GetChildAtPoint(main.trackPlay.Location + New Size(5, 5), GetChildAtPointSkip.Invisible))
             Raise(main.trackPlay, "OnScroll", EventArgs.Empty)
             main.trackPlay.Value = 12
             Assert.Equal(WMPPlayState.wmppsPlaying, main.PlayerA.playState)
