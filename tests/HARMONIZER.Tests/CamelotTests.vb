@@ -1,5 +1,3 @@
-Imports Levels = HARMONIZER.camelot_system.lstCompatibles.Levels
-
 Public Class CamelotTests
     Private ReadOnly Lng As New LanguageManager
     Private ReadOnly Camelot As New camelot_system

@@ -1,5 +1,3 @@
-Imports WMPLib
-
 Public Class PlayerTests
     <Fact>
     Public Sub ClickPlaysTrackAndPlayButtonAndBarControlIt()
