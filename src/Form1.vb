@@ -464,7 +464,7 @@ Public Class Form1
                     xInfo.ShowDialog()
                     If (xInfo.Accepted = True) Then
                         Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\Harmonizer Config")
-                        File.CreateText(FileName)
+                        File.CreateText(FileName).Close()
                         Blinker.Enabled = True
                     Else
                         Close()

@@ -93,7 +93,7 @@ Public Class LanguageManager
             If Not IsNothing(fileInput) Then
                 If fileInput.Length > 0 Then
 
-                    Dim SRead As New IO.StreamReader(fileInput)
+                    Using SRead As New IO.StreamReader(fileInput)
                     ' 95 is the character code of "_". Lines read as "id_text". A line with a
                     ' second "_" splits into three or more parts and is skipped.
                     Const Separador As Integer = 95 '-Separator [_]-
@@ -119,11 +119,10 @@ Public Class LanguageManager
                         End If
                     End While
 
-                    SRead.Close()
-
                     ' The last id-0 line wins. The name is not trimmed, unlike the values in
                     ' loadLanguage.
                     If VLIST.Count > 0 Then Return VLIST(VLIST.Count - 1).Value Else Return ""
+                    End Using
 
                 Else
                     Return ""

@@ -287,12 +287,18 @@ Public Class ProgressBarDoubleBF
 
         End If
 
-        ' The bitmap stays alive as the BackgroundImage, and Refresh repaints at once. Only the
-        ' Graphics is released afterwards.
+        ' The bitmap stays alive as the BackgroundImage, and Refresh repaints at once. The
+        ' Graphics, the pens and brushes and the previous background are released afterwards.
+        Dim oldBackground As Image = Me.BackgroundImage
         Me.BackgroundImage = bitmapCanvas
         Me.Refresh()
         'dispose obsolets
         _traspass.Dispose()
+        _traspass_fons.Dispose()
+        For Each b As SolidBrush In {_pluma, _pluma_fons, pincellO, pincell, p1, p2, p3, p4, p5, p6}
+            b.Dispose()
+        Next
+        If oldBackground IsNot Nothing Then oldBackground.Dispose()
         gr.Dispose()
     End Sub
 
