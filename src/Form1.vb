@@ -683,14 +683,14 @@ Public Class Form1
 
 
     ''' <summary>
-    ''' playState 3 is wmppsPlaying and 2 is wmppsPaused. While playing, the button image alternates
-    ''' every 4 ticks, and while paused every 2 ticks. Any other state shows image 1.
+    ''' While playing, the button image alternates every 4 ticks, and while paused every 2 ticks. Any
+    ''' other state shows image 1.
     ''' </summary>
     Private Sub ply_Tick(sender As System.Object, e As System.EventArgs) Handles PlayTimer.Tick
         PlyTicks += 1
 
         If CrossFadeMode = False Then
-            If (PlayerA.playState = 3) Then
+            If (PlayerA.playState = WMPLib.WMPPlayState.wmppsPlaying) Then
                 If (PlyTicks >= 4) Then
                     PlyTicks = 0
                     If PlyState = True Then
@@ -737,7 +737,7 @@ Public Class Form1
             Else
                 lblPlayTime.Text = "--:--"
 
-                If (PlayerA.playState = 2) Then
+                If (PlayerA.playState = WMPLib.WMPPlayState.wmppsPaused) Then
                     If (PlyTicks >= 2) Then
                         PlyTicks = 0
                         If PlyState = True Then
@@ -765,7 +765,7 @@ Public Class Form1
                 RealPlayer = PlayerB
                 RealTrackbar = trackPlayB
             End If
-            If (RealPlayer.playState = 3) Then
+            If (RealPlayer.playState = WMPLib.WMPPlayState.wmppsPlaying) Then
                 If (PlyTicks >= 4) Then
                     PlyTicks = 0
                     If PlyState = True Then
@@ -825,7 +825,7 @@ Public Class Form1
             Else
                 lblPlayTime.Text = "--:--"
 
-                If (RealPlayer.playState = 2) Then
+                If (RealPlayer.playState = WMPLib.WMPPlayState.wmppsPaused) Then
                     If (PlyTicks >= 2) Then
                         PlyTicks = 0
                         If PlyState = True Then
@@ -855,7 +855,7 @@ Public Class Form1
     ''' ply_Tick's own Value updates during playback must not seek the player onto itself.
     ''' </summary>
     Private Sub trackPlay_ValueChanged(sender As System.Object, e As System.EventArgs) Handles trackPlay.ValueChanged
-        If Not (PlayerA.playState = 2) Then Exit Sub
+        If Not (PlayerA.playState = WMPLib.WMPPlayState.wmppsPaused) Then Exit Sub
         PlayerA.Ctlcontrols.currentPosition = trackPlay.Value
         PlayerA.Ctlcontrols.play()
     End Sub
@@ -866,7 +866,7 @@ Public Class Form1
     ''' Same pause-gated seek as trackPlay_ValueChanged, for PlayerB.
     ''' </summary>
     Private Sub trackPlayB_ValueChanged(sender As System.Object, e As System.EventArgs) Handles trackPlayB.ValueChanged
-        If Not (PlayerB.playState = 2) Then Exit Sub
+        If Not (PlayerB.playState = WMPLib.WMPPlayState.wmppsPaused) Then Exit Sub
         PlayerB.Ctlcontrols.currentPosition = trackPlayB.Value
         PlayerB.Ctlcontrols.play()
     End Sub
@@ -875,10 +875,10 @@ Public Class Form1
     ''' are reloaded.
     ''' </summary>
     Private Sub cmdSettings_Click(sender As System.Object, e As System.EventArgs) Handles cmdSettings.Click
-        If (PlayerA.playState = 3) Then
+        If (PlayerA.playState = WMPLib.WMPPlayState.wmppsPlaying) Then
             PlayerA.Ctlcontrols.stop()
         End If
-        If (PlayerB.playState = 3) Then
+        If (PlayerB.playState = WMPLib.WMPPlayState.wmppsPlaying) Then
             PlayerB.Ctlcontrols.stop()
         End If
 
@@ -892,7 +892,7 @@ Public Class Form1
         End If
     End Sub
     Private Sub cmdClose_Click(sender As System.Object, e As System.EventArgs) Handles cmdClose.Click
-        If (PlayerA.playState = 3) Then
+        If (PlayerA.playState = WMPLib.WMPPlayState.wmppsPlaying) Then
             PlayerA.Ctlcontrols.stop()
         End If
         Me.Close()
