@@ -513,7 +513,7 @@ Public Class Form1
         ' that click into a no-op.
         Try
             ChangedPLS = False
-            Dim itemChangedSecondaryTime As camelot_system.GridVisualizer = dGrid.Rows(e.RowIndex).DataBoundItem
+            Dim ClickedItem As camelot_system.GridVisualizer = dGrid.Rows(e.RowIndex).DataBoundItem
             slInDX = e.RowIndex
 
             ' In crossfade mode a manual pick stops both players, restores both to the configured
@@ -528,7 +528,7 @@ Public Class Form1
                 MasterA = False
             End If
 
-            LaunchItem(itemChangedSecondaryTime, True)
+            LaunchItem(ClickedItem, True)
         Catch
 
 

@@ -18,9 +18,9 @@ Public Class LanguageManager
         ' DirSearch's Key is the directory, so it is dropped here. Files whose name line reads as
         ' empty are left out.
         For Each kpv As KeyValuePair(Of String, String) In LNGS
-            Dim INDER As String = getHeader(kpv.Value)
-            If INDER.Length > 0 Then
-                Me.Languages.Add(New KeyValuePair(Of String, String)(INDER, kpv.Value))
+            Dim HEADER As String = getHeader(kpv.Value)
+            If HEADER.Length > 0 Then
+                Me.Languages.Add(New KeyValuePair(Of String, String)(HEADER, kpv.Value))
             End If
         Next
 
@@ -46,10 +46,10 @@ Public Class LanguageManager
         Dim CULTURE = System.Globalization.CultureInfo.CurrentCulture.ThreeLetterISOLanguageName
         ' For example, "spa" gives BaseDirectory & "lngSPA.lng". The match below is an exact,
         ' case-sensitive comparison against the path from the directory search.
-        Dim mpspanish As String = AppDomain.CurrentDomain.BaseDirectory & "lng" & UCase(CULTURE) & ".lng"
+        Dim CULTURE_FILE As String = AppDomain.CurrentDomain.BaseDirectory & "lng" & UCase(CULTURE) & ".lng"
 
         For i = 0 To Me.Languages.Count - 1
-            If Me.Languages(i).Value = mpspanish Then Return Me.Languages(i)
+            If Me.Languages(i).Value = CULTURE_FILE Then Return Me.Languages(i)
         Next
 
         For i As Integer = 0 To Me.Languages.Count - 1
@@ -77,13 +77,13 @@ Public Class LanguageManager
 
         ' If no name matches, this default pair has Nothing for both Key and Value. Passed to
         ' setLanguage, it shows an error message and returns False.
-        Dim EVOLVE As New KeyValuePair(Of String, String)
+        Dim NOT_FOUND As New KeyValuePair(Of String, String)
 
         For i = 0 To Me.Languages.Count - 1
             If byStringID = Me.Languages(i).Key Then Return Me.Languages(i)
         Next
 
-        Return EVOLVE
+        Return NOT_FOUND
 
     End Function
     '///////////////////////////////////////////////////////////////////////////////////////
