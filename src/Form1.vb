@@ -622,8 +622,6 @@ Public Class Form1
     ''' </summary>
     Private Sub axALL_StatusChange(sender As Object, e As System.EventArgs) 'Translate to desired axReproductor
         Dim Rep As AxWMPLib.AxWindowsMediaPlayer = sender
-        Dim TrackReal As TrackBar
-        If CrossFadeMode = False Then TrackReal = Me.trackPlay
 
         Select Case Rep.playState
             Case WMPLib.WMPPlayState.wmppsPaused 'Do Nothing

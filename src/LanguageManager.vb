@@ -97,7 +97,6 @@ Public Class LanguageManager
                     ' 95 is the character code of "_". Lines read as "id_text". A line with a
                     ' second "_" splits into three or more parts and is skipped.
                     Const Separador As Integer = 95 '-Separator [_]-
-                    Dim CADENA As String = ""
                     Dim VLIST As New List(Of KeyValuePair(Of Integer, String))
 
                     While SRead.EndOfStream = False  ''Read Lines
@@ -151,7 +150,6 @@ Public Class LanguageManager
             '/// Open For Read.
             Dim SRead As New IO.StreamReader(PATH)
             Const Separador As Integer = 95 '/-Separator [_]-
-            Dim CADENA As String = ""
             Dim VLIST As New List(Of KeyValuePair(Of Integer, String))
 
             While SRead.EndOfStream = False  ''Read Lines
@@ -226,16 +224,14 @@ Public Class LanguageManager
             For i As Integer = 1 To Cadena.Length
                 CH = Right(Left(Cadena, i), 1)
                 If Asc(CH) = Separador Then
-                    Dim Str As String = BUFFER
-                    ListaString.Add(Str) : BUFFER = ""
+                    ListaString.Add(BUFFER) : BUFFER = ""
                 Else
                     BUFFER = BUFFER & CH
                 End If
             Next
 
             If BUFFER.Length > 0 Then
-                Dim Str As String = BUFFER
-                ListaString.Add(Str)
+                ListaString.Add(BUFFER)
             End If
 
 
@@ -298,10 +294,8 @@ Public Class LanguageManager
             ' The first match is returned, and load time already merges repeated ids. An unknown
             ' id returns "".
             For i As Integer = 0 To Me.ph.Count - 1
-                Dim RTN As New KeyValuePair(Of Integer, String)
                 If Me.ph(i).Key = ID Then
-                    RTN = Me.ph(i)
-                    Return RTN.Value
+                    Return Me.ph(i).Value
                 End If
             Next
 

@@ -166,9 +166,7 @@ Public Class ProgressBarDoubleBF
         Catch
         End Try
 
-        Dim _traspass As Pen = New Pen(Me.ForeColor)
         Dim _pluma As SolidBrush = New SolidBrush(Me.ForeColor)
-        Dim _traspass_fons As Pen = New Pen(Me.BackColor)
         Dim _pluma_fons As SolidBrush = New SolidBrush(Me.BackColor)
         Dim pincellO As SolidBrush = New SolidBrush(Color_Text_Fons)
         Dim pincell As SolidBrush = New SolidBrush(Color_Text)
@@ -191,11 +189,9 @@ Public Class ProgressBarDoubleBF
             percent = 0
         End Try
         Dim EstirV As Long = 0
-        Dim EstirV_deduit As Long = 0
         Try
             ' Percent scaled to pixel width: 31% of amp 180 is 55.8, which rounds to 56.
             EstirV = percent * amp / 100
-            EstirV_deduit = EstirV
         Catch
             EstirV = 0
         End Try
@@ -241,8 +237,8 @@ Public Class ProgressBarDoubleBF
             Dim stringSize As SizeF = gr.MeasureString(str, font)
             Dim rectStr_nor As New Point
             ' Centres the text on the bar. With amp 180 and a text width of 40, X is 90 - 20 = 70.
-            rectStr_nor.X = amp / 2 - stringSize.Width / 2 - 0
-            rectStr_nor.Y = alt / 2 - stringSize.Height / 2 - 0
+            rectStr_nor.X = amp / 2 - stringSize.Width / 2
+            rectStr_nor.Y = alt / 2 - stringSize.Height / 2
             'Efecte 3D a la inrevés
             Dim rectStr_esquerra_dalt As Point = rectStr_nor
             rectStr_esquerra_dalt.X -= 1
@@ -254,18 +250,13 @@ Public Class ProgressBarDoubleBF
             rectStr_dreta_dalt.Y -= 1
             Dim rectStr_esquerra As Point = rectStr_nor
             rectStr_esquerra.X -= 1
-            rectStr_esquerra.Y = rectStr_esquerra.Y
             Dim rectStr_nonic As Point = rectStr_nor
-            rectStr_nonic.X = rectStr_nonic.X
-            rectStr_nonic.Y = rectStr_nonic.Y
             Dim rectStr_dreta As Point = rectStr_nor
             rectStr_dreta.X += 1
-            rectStr_dreta.Y = rectStr_dreta.Y
             Dim rectStr_esquerra_baix As Point = rectStr_nor
             rectStr_esquerra_baix.X -= 1
             rectStr_esquerra_baix.Y += 1
             Dim rectStr_baix As Point = rectStr_nor
-            rectStr_baix.X = rectStr_baix.X
             rectStr_baix.Y = rectStr_baix.Y + 1
             Dim rectStr_dreta_baix As Point = rectStr_nor
             rectStr_dreta_baix.X += 1
@@ -288,13 +279,11 @@ Public Class ProgressBarDoubleBF
         End If
 
         ' The bitmap stays alive as the BackgroundImage, and Refresh repaints at once. The
-        ' Graphics, the pens and brushes and the previous background are released afterwards.
+        ' Graphics, the brushes and the previous background are released afterwards.
         Dim oldBackground As Image = Me.BackgroundImage
         Me.BackgroundImage = bitmapCanvas
         Me.Refresh()
         'dispose obsolets
-        _traspass.Dispose()
-        _traspass_fons.Dispose()
         For Each b As SolidBrush In {_pluma, _pluma_fons, pincellO, pincell, p1, p2, p3, p4, p5, p6}
             b.Dispose()
         Next
